@@ -923,7 +923,7 @@ Public Class Form1
         tweek = New Advanced_tweeking
         tweek.Map_Directory = Map_Directory
         tweek.Current_Map = Current_Map
-        tweek.World_Size = Level0Size - 1
+        tweek.World_Size = Level0Size + 1
 
         ' The sizes passed are the level side lengths; for a world size of 1024 these are 1024,
         ' 512 and 256.
