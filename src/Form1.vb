@@ -226,6 +226,10 @@ Public Class Form1
             Dim directory As String = TextBox1.Text
 
             UI_off()
+            ' A run that failed part-way leaves its entries behind, so each run starts empty.
+            For Each Pending As Queue In New Queue() {Spawn_Flag_US, Spawn_Flag_NVA, StrategicNeighbours, Spawn_Tank, Spawn_Infantry, Spawn_Boat, Spawn_LandingCraft, Spawn_Car, Spawn_Heli, Spawn_Amphibius}
+                Pending.Clear()
+            Next
 
             TextBox2.Text = ""
             ' This method makes exactly 12 Update_Status calls, matching ProgressBar1.Maximum of
@@ -475,10 +479,10 @@ Public Class Form1
             Active_Flag_US += "AIStrategicArea.addAllowedVehicleGroup AmphibiusVehicles" & Chr(13) & Chr(10)
             Active_Flag_US += "AIStrategicArea.addAllowedVehicleGroup seaVehicles" & Chr(13) & Chr(10)
 
-            Active_Flag_US += "AIStrategicArea.setOrderPosition Infantry " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Y.ToString & Chr(13) & Chr(10)
-            Active_Flag_US += "AIStrategicArea.setOrderPosition Tank " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Y.ToString & Chr(13) & Chr(10)
-            Active_Flag_US += "AIStrategicArea.setOrderPosition Car " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Y.ToString & Chr(13) & Chr(10)
-            Active_Flag_US += "AIStrategicArea.setOrderPosition Amphibius " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Y.ToString & Chr(13) & Chr(10)
+            Active_Flag_US += "AIStrategicArea.setOrderPosition Infantry " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Z.ToString & Chr(13) & Chr(10)
+            Active_Flag_US += "AIStrategicArea.setOrderPosition Tank " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Z.ToString & Chr(13) & Chr(10)
+            Active_Flag_US += "AIStrategicArea.setOrderPosition Car " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Z.ToString & Chr(13) & Chr(10)
+            Active_Flag_US += "AIStrategicArea.setOrderPosition Amphibius " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Z.ToString & Chr(13) & Chr(10)
 
             ' Side 1 is used for flags answered as US; side 2 is used below for NVA.
             Active_Flag_US += "aiStrategicArea.setSide 1" & Chr(13) & Chr(10)
@@ -519,10 +523,10 @@ Public Class Form1
             Active_Flag_NVA += "AIStrategicArea.addAllowedVehicleGroup AmphibiusVehicles" & Chr(13) & Chr(10)
             Active_Flag_NVA += "AIStrategicArea.addAllowedVehicleGroup seaVehicles" & Chr(13) & Chr(10)
 
-            Active_Flag_NVA += "AIStrategicArea.setOrderPosition Infantry " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Y.ToString & Chr(13) & Chr(10)
-            Active_Flag_NVA += "AIStrategicArea.setOrderPosition Tank " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Y.ToString & Chr(13) & Chr(10)
-            Active_Flag_NVA += "AIStrategicArea.setOrderPosition Car " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Y.ToString & Chr(13) & Chr(10)
-            Active_Flag_NVA += "AIStrategicArea.setOrderPosition Amphibius " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Y.ToString & Chr(13) & Chr(10)
+            Active_Flag_NVA += "AIStrategicArea.setOrderPosition Infantry " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Z.ToString & Chr(13) & Chr(10)
+            Active_Flag_NVA += "AIStrategicArea.setOrderPosition Tank " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Z.ToString & Chr(13) & Chr(10)
+            Active_Flag_NVA += "AIStrategicArea.setOrderPosition Car " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Z.ToString & Chr(13) & Chr(10)
+            Active_Flag_NVA += "AIStrategicArea.setOrderPosition Amphibius " & Spawn_Flag.X.ToString & "/" & Spawn_Flag.Z.ToString & Chr(13) & Chr(10)
 
             Active_Flag_NVA += "aiStrategicArea.setSide 2" & Chr(13) & Chr(10)
             Active_Flag_NVA += "aiStrategicArea.setTakeable 1 0" & Chr(13) & Chr(10)
@@ -582,7 +586,7 @@ Public Class Form1
                     'HELICOPTERS
                 Case "ChinookSpawner", "CobraSpawner", "CorsairSpawner", "F4PhantomSpawner", "JetMissileSpawner", "MI8Spawner", "MI8CargoSpawner", "MIG17Spawner", "MIG21Spawner", "UH1AssaultSpawner", "UH1TransportSpawner"
                     Spawn_Heli.Enqueue(Spawn_Vehicle)
-                Case "BTR60spawner"
+                Case "BTR60spawner", "BTR60Spawner"
                     Spawn_Amphibius.Enqueue(Spawn_Vehicle)
                 Case Else
                     Dim f2 As Form2
@@ -617,6 +621,7 @@ Public Class Form1
                     End Select
                     f2.Button6.Enabled = True
                     f2.Button7.Enabled = True
+                    f2.Dispose()
             End Select
             i = fileDataLower.IndexOf("object.create", i + 13)
         End While

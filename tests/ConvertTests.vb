@@ -30,6 +30,9 @@ Public Class ConvertTests
         Assert.Contains("aiStrategicArea.setSide 1", Sides(1))
         Assert.Contains("aiStrategicArea.setSide 2", Sides(2))
         Assert.Contains("aiStrategicArea.setSide 2", Sides(3))
+        ' Bots are ordered to the flag's ground point, X/Z: AlphaFlag stands at 100/20/300.
+        Assert.Contains("AIStrategicArea.setOrderPosition Infantry 100/300" & vbCrLf, Sides(1))
+        Assert.Contains("AIStrategicArea.setOrderPosition Amphibius 50/60" & vbCrLf, Sides(2))
 
         Dim PathFinding As String = File.ReadAllText(Folder & "/AIpathFinding.con")
         Assert.StartsWith("rem *** pathfinding debug mode", PathFinding)
@@ -93,7 +96,7 @@ Public Class ConvertTests
     End Sub
 
     <Fact>
-    Public Sub A_Folder_Without_The_Map_Files_Fails_And_Back_Lets_It_Run_Again()
+    Public Sub Failed_Runs_Show_An_Error_And_Back_Lets_It_Run_Again_Afresh()
         Dim Form As Form1 = Start()
         Dim Folder As String = New_Folder()
         Form.Button2.PerformClick()
@@ -106,9 +109,23 @@ Public Class ConvertTests
 
         Form.Button1.PerformClick()
         Assert.Equal(0, Form.ProgressBar1.Value)
+        ' This run fails part-way: PattonSpawner is read, then RaftSpawner's position is no number.
+        Make_Map(Folder)
+        Write_Con(Folder & "/Conquest/ObjectSpawns.con", "Object.create PattonSpawner", "Object.absolutePosition 10/0/20", "Object.create RaftSpawner", "Object.absolutePosition thirty/0/40")
+        Assert.Equal(Flag_Prompts.Take(3).Concat(Said), Answering(AddressOf Form.Button2.PerformClick, Click("Yes"), Click("No"), Click("No"), Click("OK")))
+        ' And this one fails reading the flags: AlphaFlag and BravoFlag are read, CharlieFlag's position is no number.
+        Form.Button1.PerformClick()
+        Make_Map(Folder)
+        Write_Con(Folder & "/Conquest/ControlPoints.con", "Object.create AlphaFlag", "Object.absolutePosition 100/20/300", "Object.create BravoFlag", "Object.absolutePosition 50/10/60", "Object.create CharlieFlag", "Object.absolutePosition seventy/5/80")
+        Assert.Equal(Flag_Prompts.Take(2).Concat(Said), Answering(AddressOf Form.Button2.PerformClick, Click("Yes"), Click("No"), Click("OK")))
+
+        Form.Button1.PerformClick()
         Make_Map(Folder)
         Assert.Equal(Flag_Prompts, Answering(AddressOf Form.Button2.PerformClick, Map_Answers()))
         Assert.Equal(12, Form.ProgressBar1.Value)
         Assert.True(Form.Button2.Enabled)
+        ' The retry writes each flag and spawn point once.
+        Assert.Single(Text.RegularExpressions.Regex.Matches(File.ReadAllText(Folder & "/ai/StrategicAreas.con"), "create AlphaFlag"))
+        Assert.Contains("ai.setMapSpawnPoints 0 10/20" & vbCrLf, File.ReadAllText(Folder & "/AIpathFinding.con"))
     End Sub
 End Class
