@@ -58,7 +58,6 @@ Public Class Form1
     Private Spawn_Heli As New Queue
     Private Spawn_Amphibius As New Queue
     Private World_Size As String
-    Private dialogDisplayed As Boolean = False
 
     Public Sub New()
         MyBase.New()
@@ -73,10 +72,7 @@ Public Class Form1
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        Dim flags As CP.Windows.Forms.BrowseFlags
-
-
-        folderBrowser1.BrowseFlags = flags
+        folderBrowser1.BrowseFlags = CP.Windows.Forms.BrowseFlags.None
         folderBrowser1.Title = "Select the map directory (eg. ""...\BfVietnam\levels\[YOUR MAP]"")"
         If folderBrowser1.ShowDialog(NullWindow.Window) Then
 
@@ -329,11 +325,9 @@ Public Class Form1
     End Sub
     Private Sub Read_Spawn_Flags(ByVal Map_Directory As String)
         Dim FileStream As System.IO.StreamReader
-        Dim FileStreamW As System.IO.StreamWriter
         Dim fileData As String
-        Dim splitstring As String()
         Dim removestring As String()
-        Dim counter, Spawn_Name_Starts, Spawn_Name_Ends, ObjectAbsolutePosition_Starts, ObjectAbsolutePosition_End As Integer
+        Dim Spawn_Name_Starts, Spawn_Name_Ends, ObjectAbsolutePosition_Starts, ObjectAbsolutePosition_End As Integer
         Dim Spawn_Flag As Spawn_Flag
 
         FileStream = System.IO.File.OpenText(Map_Directory & "\Conquest\ControlPoints.con")
@@ -394,9 +388,7 @@ Public Class Form1
         Dim FileStreamW As System.IO.StreamWriter
         Firstflagoff = False
         FirstFlagX_NVA = False
-        Dim y As Integer
         Dim x As Integer
-        Dim sObjectPosition As String()
         ' ReDim takes the upper bound, so the array has one more slot than there are names. Only
         ' indexes 0 to FS_Number are filled and read.
         ReDim tempconc(StrategicNeighbours.Count)
@@ -546,7 +538,6 @@ Public Class Form1
 
     Private Sub Read_Spawn_Vehicles(ByVal Map_Directory As String)
         Dim FileStream As System.IO.StreamReader
-        Dim sSplit As String()
         Dim i As Integer
         Dim v, x, S As Integer
         Dim fileData As String
@@ -629,7 +620,6 @@ Public Class Form1
 
     Private Sub Read_Spawn_Soldiers(ByVal Map_Directory As String)
         Dim FileStream As System.IO.StreamReader
-        Dim sSplit As String()
         Dim i As Integer
         Dim v, x, S As Integer
         Dim fileData As String
@@ -666,7 +656,7 @@ Public Class Form1
         Dim FileStreamW As System.IO.StreamWriter
         Dim AIpathFinding As String
         Dim T As Spawn_Vehicle
-        Dim X, Y, S, p As Integer
+        Dim S, p As Integer
         ' For BF1942 the script is wrapped in "if v_arg1 == host" ... "endif", so this check and
         ' the one near the end must stay paired.
         If GT = Game_Type.BF1942 Then
@@ -897,7 +887,7 @@ Public Class Form1
         ' World_Size is the string read from Terrain.con and is converted implicitly here, so
         ' Copy_World_Size must have run first.
         Level0Size = World_Size - 1
-        Dim a, b, c, d, e, f, w, q, g As Integer
+        Dim a, b As Integer
         Dim tweek As Advanced_tweeking
 
         ' OpenWrite does not create the Pathfinding directory, so it must already exist.
