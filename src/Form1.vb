@@ -10,7 +10,7 @@ Public Class Form1
         ''' One shared instance serves every dialog. Its handle is IntPtr.Zero, so dialogs shown
         ''' with it have no owner window.
         ''' </summary>
-        Private Shared soleInstance As Object = New NullWindow
+        Private Shared soleInstance As New NullWindow
 
         Private Sub New()
 
@@ -18,7 +18,7 @@ Public Class Form1
 
         Public Shared ReadOnly Property Window() As System.Windows.Forms.IWin32Window
             Get
-                Return CType(soleInstance, IWin32Window)
+                Return soleInstance
             End Get
         End Property
 
@@ -199,7 +199,7 @@ Public Class Form1
     ''' Copies files and subdirectories recursively, overwriting files that already exist in the
     ''' destination.
     ''' </summary>
-    Public Function CopyDirectory(ByVal source As String, ByVal destination As String)
+    Public Sub CopyDirectory(ByVal source As String, ByVal destination As String)
 
         Dim sourcedir As New System.IO.DirectoryInfo(source)
         For Each fi As System.IO.FileInfo In sourcedir.GetFiles()
@@ -211,7 +211,7 @@ Public Class Form1
             System.IO.Directory.CreateDirectory(destinationsubdir)
             CopyDirectory(sourcesubdir.FullName, destinationsubdir)
         Next sourcesubdir
-    End Function
+    End Sub
     ''' <summary>
     ''' Runs the whole conversion in order. The co-op files are copied first because the AI.con and
     ''' ai directory they supply are rewritten later. Copy_World_Size must run before
