@@ -326,7 +326,7 @@ Public Class Form1
     Private Sub Read_Spawn_Flags(ByVal Map_Directory As String)
         Dim FileStream As System.IO.StreamReader
         Dim fileData As String
-        Dim removestring As String()
+        Dim Position_Parts As String()
         Dim Spawn_Name_Starts, Spawn_Name_Ends, ObjectAbsolutePosition_Starts, ObjectAbsolutePosition_End As Integer
         Dim Spawn_Flag As Spawn_Flag
 
@@ -352,12 +352,12 @@ Public Class Form1
             ' 23 is the length of "object.absoluteposition", and CInt accepts the space left in
             ' front of X. "Object.absolutePosition 100/20/300" gives X=100, Y=20, Z=300. The split
             ' limit of 3 keeps anything after a third slash inside Z.
-            removestring = fileData.Substring(ObjectAbsolutePosition_Starts + 23, ObjectAbsolutePosition_End - ObjectAbsolutePosition_Starts - 23).Split(New Char() {"/"c}, 3)
+            Position_Parts = fileData.Substring(ObjectAbsolutePosition_Starts + 23, ObjectAbsolutePosition_End - ObjectAbsolutePosition_Starts - 23).Split(New Char() {"/"c}, 3)
             ' CInt rounds fractional coordinates to the nearest integer. A value that is not a
             ' number throws, and GOGOGO reports that as a general processing error.
-            Spawn_Flag.X = CInt(removestring(0))
-            Spawn_Flag.Y = CInt(removestring(1))
-            Spawn_Flag.Z = CInt(removestring(2))
+            Spawn_Flag.X = CInt(Position_Parts(0))
+            Spawn_Flag.Y = CInt(Position_Parts(1))
+            Spawn_Flag.Z = CInt(Position_Parts(2))
             ' The user decides each flag's side: Yes sends it to the US queue, and anything else
             ' sends it to the NVA queue.
             If MsgBox("Is this Flag a US Flag?" & Chr(13) & Chr(10) & Spawn_Flag.Name, MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
@@ -538,10 +538,9 @@ Public Class Form1
 
     Private Sub Read_Spawn_Vehicles(ByVal Map_Directory As String)
         Dim FileStream As System.IO.StreamReader
-        Dim i As Integer
-        Dim v, x, S As Integer
+        Dim Spawn_Name_Starts, Spawn_Name_Ends, ObjectAbsolutePosition_Starts, ObjectAbsolutePosition_End As Integer
         Dim fileData As String
-        Dim sStuff As String()
+        Dim Position_Parts As String()
         Dim Spawn_Vehicle As Spawn_Vehicle
         FileStream = System.IO.File.OpenText(Map_Directory & "\Conquest\ObjectSpawns.con")
         fileData += FileStream.ReadToEnd & vbCrLf
@@ -550,17 +549,17 @@ Public Class Form1
         Dim fileDataLower As String
         fileDataLower = fileData.ToLower
 
-        i = fileDataLower.IndexOf("object.create", 0)
+        Spawn_Name_Starts = fileDataLower.IndexOf("object.create", 0)
 
-        While i <> -1
-            v = fileDataLower.IndexOf("object.absoluteposition", i)
-            x = fileData.IndexOf(vbCrLf, i)
-            Spawn_Vehicle.Name = fileData.Substring(i + 14, x - i - 14)
-            S = fileData.IndexOf(vbCrLf, v)
-            sStuff = fileData.Substring(v + 23, S - v - 23).Split(New Char() {"/"c}, 3)
-            Spawn_Vehicle.X = CInt(sStuff(0))
-            Spawn_Vehicle.Y = CInt(sStuff(1))
-            Spawn_Vehicle.Z = CInt(sStuff(2))
+        While Spawn_Name_Starts <> -1
+            ObjectAbsolutePosition_Starts = fileDataLower.IndexOf("object.absoluteposition", Spawn_Name_Starts)
+            Spawn_Name_Ends = fileData.IndexOf(vbCrLf, Spawn_Name_Starts)
+            Spawn_Vehicle.Name = fileData.Substring(Spawn_Name_Starts + 14, Spawn_Name_Ends - Spawn_Name_Starts - 14)
+            ObjectAbsolutePosition_End = fileData.IndexOf(vbCrLf, ObjectAbsolutePosition_Starts)
+            Position_Parts = fileData.Substring(ObjectAbsolutePosition_Starts + 23, ObjectAbsolutePosition_End - ObjectAbsolutePosition_Starts - 23).Split(New Char() {"/"c}, 3)
+            Spawn_Vehicle.X = CInt(Position_Parts(0))
+            Spawn_Vehicle.Y = CInt(Position_Parts(1))
+            Spawn_Vehicle.Z = CInt(Position_Parts(2))
 
             ' Names are compared exactly, including case. Any name not listed falls through to the
             ' Form2 prompt.
@@ -614,16 +613,15 @@ Public Class Form1
                     f2.Button7.Enabled = True
                     f2.Dispose()
             End Select
-            i = fileDataLower.IndexOf("object.create", i + 13)
+            Spawn_Name_Starts = fileDataLower.IndexOf("object.create", Spawn_Name_Starts + 13)
         End While
     End Sub
 
     Private Sub Read_Spawn_Soldiers(ByVal Map_Directory As String)
         Dim FileStream As System.IO.StreamReader
-        Dim i As Integer
-        Dim v, x, S As Integer
+        Dim Spawn_Name_Starts, Spawn_Name_Ends, ObjectAbsolutePosition_Starts, ObjectAbsolutePosition_End As Integer
         Dim fileData As String
-        Dim sStuff As String()
+        Dim Position_Parts As String()
         Dim Spawn_Vehicle As Spawn_Vehicle
         FileStream = System.IO.File.OpenText(Map_Directory & "\Conquest\SoldierSpawns.con")
         fileData += FileStream.ReadToEnd & vbCrLf
@@ -632,23 +630,23 @@ Public Class Form1
         Dim fileDataLower As String
         fileDataLower = fileData.ToLower
 
-        i = fileDataLower.IndexOf("object.create", 0)
+        Spawn_Name_Starts = fileDataLower.IndexOf("object.create", 0)
 
-        While i <> -1
-            v = fileDataLower.IndexOf("object.absoluteposition", i)
-            x = fileData.IndexOf(vbCrLf, i)
-            Spawn_Vehicle.Name = fileData.Substring(i + 14, x - i - 14)
-            S = fileData.IndexOf(vbCrLf, v)
-            sStuff = fileData.Substring(v + 23, S - v - 23).Split(New Char() {"/"c}, 3)
-            Spawn_Vehicle.X = CInt(sStuff(0))
-            Spawn_Vehicle.Y = CInt(sStuff(1))
-            Spawn_Vehicle.Z = CInt(sStuff(2))
+        While Spawn_Name_Starts <> -1
+            ObjectAbsolutePosition_Starts = fileDataLower.IndexOf("object.absoluteposition", Spawn_Name_Starts)
+            Spawn_Name_Ends = fileData.IndexOf(vbCrLf, Spawn_Name_Starts)
+            Spawn_Vehicle.Name = fileData.Substring(Spawn_Name_Starts + 14, Spawn_Name_Ends - Spawn_Name_Starts - 14)
+            ObjectAbsolutePosition_End = fileData.IndexOf(vbCrLf, ObjectAbsolutePosition_Starts)
+            Position_Parts = fileData.Substring(ObjectAbsolutePosition_Starts + 23, ObjectAbsolutePosition_End - ObjectAbsolutePosition_Starts - 23).Split(New Char() {"/"c}, 3)
+            Spawn_Vehicle.X = CInt(Position_Parts(0))
+            Spawn_Vehicle.Y = CInt(Position_Parts(1))
+            Spawn_Vehicle.Z = CInt(Position_Parts(2))
 
             ' Every soldier spawn becomes an infantry spawn point. These are added after any
             ' vehicles the user classed as infantry, because GOGOGO reads vehicles first.
             Spawn_Infantry.Enqueue(Spawn_Vehicle)
 
-            i = fileDataLower.IndexOf("object.create", i + 13)
+            Spawn_Name_Starts = fileDataLower.IndexOf("object.create", Spawn_Name_Starts + 13)
         End While
     End Sub
 
