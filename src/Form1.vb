@@ -383,21 +383,21 @@ Public Class Form1
         Dim FLAGSTUFF, NVA_Flagstuff, Active_Flag_US, Active_Flag_NVA As String
         Dim Spawn_Flag As Spawn_Flag
         Dim Stuff, SpawnAmount As Integer
-        Dim tempconc() As String, FS_Number As Integer
-        Dim FirstFlagX_NVA, Firstflagoff As Boolean
+        Dim Flag_Names() As String, FS_Number As Integer
+        Dim Firstflagoff_NVA, Firstflagoff As Boolean
         Dim FileStreamW As System.IO.StreamWriter
         Firstflagoff = False
-        FirstFlagX_NVA = False
+        Firstflagoff_NVA = False
         Dim x As Integer
         ' ReDim takes the upper bound, so the array has one more slot than there are names. Only
         ' indexes 0 to FS_Number are filled and read.
-        ReDim tempconc(StrategicNeighbours.Count)
+        ReDim Flag_Names(StrategicNeighbours.Count)
         SpawnAmount = StrategicNeighbours.Count - 1
         FS_Number = StrategicNeighbours.Count - 1
         For Stuff = 0 To SpawnAmount
             ' Dequeue empties StrategicNeighbours, so this method only sees flags read in the same
             ' run by Read_Spawn_Flags.
-            tempconc(Stuff) = StrategicNeighbours.Dequeue()
+            Flag_Names(Stuff) = StrategicNeighbours.Dequeue()
         Next
 
         FLAGSTUFF += "rem *** Create vehicle groups ***" & Chr(13) & Chr(10)
@@ -458,8 +458,8 @@ Public Class Form1
             ' Every flag except this one becomes a neighbour, so all areas are linked to each
             ' other regardless of side.
             For x = 0 To FS_Number
-                If Not tempconc(x).Equals(Spawn_Flag.Name) Then
-                    Active_Flag_US += "AIStrategicArea.addNeighbour " & tempconc(x) & Chr(13) & Chr(10)
+                If Not Flag_Names(x).Equals(Spawn_Flag.Name) Then
+                    Active_Flag_US += "AIStrategicArea.addNeighbour " & Flag_Names(x) & Chr(13) & Chr(10)
                 End If
             Next
 
@@ -491,19 +491,19 @@ Public Class Form1
             Active_Flag_NVA += "aiStrategicArea.setActive " & Spawn_Flag.Name & Chr(13) & Chr(10)
 
             ' As with the US flags, only the first NVA flag dequeued is marked as the base.
-            If FirstFlagX_NVA Then
+            If Firstflagoff_NVA Then
                 Active_Flag_NVA += "aiStrategicArea.addObjectTypeFlag Route" & Chr(13) & Chr(10)
                 Active_Flag_NVA += "aiStrategicArea.addObjectTypeFlag ControlPoint" & Chr(13) & Chr(10)
             Else
                 Active_Flag_NVA += "aiStrategicArea.addObjectTypeFlag Base" & Chr(13) & Chr(10)
                 Active_Flag_NVA += "aiStrategicArea.addObjectTypeFlag ControlPoint" & Chr(13) & Chr(10)
-                FirstFlagX_NVA = True
+                Firstflagoff_NVA = True
             End If
 
 
             For x = 0 To FS_Number
-                If Not tempconc(x).Equals(Spawn_Flag.Name) Then
-                    Active_Flag_NVA += "AIStrategicArea.addNeighbour " & tempconc(x) & Chr(13) & Chr(10)
+                If Not Flag_Names(x).Equals(Spawn_Flag.Name) Then
+                    Active_Flag_NVA += "AIStrategicArea.addNeighbour " & Flag_Names(x) & Chr(13) & Chr(10)
                 End If
             Next
 
