@@ -653,7 +653,7 @@ Public Class Form1
     Private Sub Write_AIpathFinding(ByVal Map_Directory)
         Dim FileStreamW As System.IO.StreamWriter
         Dim AIpathFinding As String
-        Dim T As Spawn_Vehicle
+        Dim Spawn_Vehicle As Spawn_Vehicle
         Dim S, p As Integer
         ' For BF1942 the script is wrapped in "if v_arg1 == host" ... "endif", so this check and
         ' the one near the end must stay paired.
@@ -686,10 +686,10 @@ Public Class Form1
         AIpathFinding += "ai.setMapSpawnPoints 0 "
         S = Spawn_Tank.Count - 1
         For p = 0 To S
-            T = Spawn_Tank.Dequeue()
+            Spawn_Vehicle = Spawn_Tank.Dequeue()
             ' Spawn points are written as X/Z pairs joined by " , ". Tanks at X=100,Z=300 and
             ' X=50,Z=60 give "100/300 , 50/60". An empty queue leaves the line with no points.
-            AIpathFinding += T.X.ToString & "/" & T.Z.ToString
+            AIpathFinding += Spawn_Vehicle.X.ToString & "/" & Spawn_Vehicle.Z.ToString
             If p < S Then AIpathFinding += " , "
         Next
         AIpathFinding += Chr(13) & Chr(10) & "ai.setSmoothing 0 20" & vbCrLf
@@ -701,8 +701,8 @@ Public Class Form1
         AIpathFinding += "ai.setMapSpawnPoints 1 "
         S = Spawn_Infantry.Count - 1
         For p = 0 To S
-            T = Spawn_Infantry.Dequeue()
-            AIpathFinding += T.X.ToString & "/" & T.Z.ToString
+            Spawn_Vehicle = Spawn_Infantry.Dequeue()
+            AIpathFinding += Spawn_Vehicle.X.ToString & "/" & Spawn_Vehicle.Z.ToString
             If p < S Then AIpathFinding += " , "
         Next
         AIpathFinding += Chr(13) & Chr(10) & "ai.setSmoothing 1 10" & vbCrLf
@@ -714,8 +714,8 @@ Public Class Form1
         AIpathFinding += "ai.setMapSpawnPoints 2 "
         S = Spawn_Boat.Count - 1
         For p = 0 To S
-            T = Spawn_Boat.Dequeue()
-            AIpathFinding += T.X.ToString & "/" & T.Z.ToString
+            Spawn_Vehicle = Spawn_Boat.Dequeue()
+            AIpathFinding += Spawn_Vehicle.X.ToString & "/" & Spawn_Vehicle.Z.ToString
             If p < S Then AIpathFinding += " , "
         Next
         AIpathFinding += Chr(13) & Chr(10) & "ai.setSmoothing 2 20" & vbCrLf
@@ -727,8 +727,8 @@ Public Class Form1
         AIpathFinding += "ai.setMapSpawnPoints 3 "
         S = Spawn_LandingCraft.Count - 1
         For p = 0 To S
-            T = Spawn_LandingCraft.Dequeue()
-            AIpathFinding += T.X.ToString & "/" & T.Z.ToString
+            Spawn_Vehicle = Spawn_LandingCraft.Dequeue()
+            AIpathFinding += Spawn_Vehicle.X.ToString & "/" & Spawn_Vehicle.Z.ToString
             If p < S Then AIpathFinding += " , "
         Next
         AIpathFinding += Chr(13) & Chr(10) & "ai.setSmoothing 3 20" & vbCrLf
@@ -740,8 +740,8 @@ Public Class Form1
         AIpathFinding += "ai.setMapSpawnPoints 4 "
         S = Spawn_Car.Count - 1
         For p = 0 To S
-            T = Spawn_Car.Dequeue()
-            AIpathFinding += T.X.ToString & "/" & T.Z.ToString
+            Spawn_Vehicle = Spawn_Car.Dequeue()
+            AIpathFinding += Spawn_Vehicle.X.ToString & "/" & Spawn_Vehicle.Z.ToString
             If p < S Then AIpathFinding += " , "
         Next
         AIpathFinding += Chr(13) & Chr(10) & "ai.setSmoothing 4 6" & vbCrLf
@@ -756,8 +756,8 @@ Public Class Form1
             AIpathFinding += "ai.setMapSpawnPoints 5 "
             S = Spawn_Heli.Count - 1
             For p = 0 To S
-                T = Spawn_Heli.Dequeue()
-                AIpathFinding += T.X.ToString & "/" & T.Z.ToString
+                Spawn_Vehicle = Spawn_Heli.Dequeue()
+                AIpathFinding += Spawn_Vehicle.X.ToString & "/" & Spawn_Vehicle.Z.ToString
                 If p < S Then AIpathFinding += " , "
             Next
             AIpathFinding += Chr(13) & Chr(10) & "ai.setSmoothing 5 20" & vbCrLf
@@ -769,8 +769,8 @@ Public Class Form1
             AIpathFinding += "ai.setMapSpawnPoints 6 "
             S = Spawn_Amphibius.Count - 1
             For p = 0 To S
-                T = Spawn_Amphibius.Dequeue()
-                AIpathFinding += T.X.ToString & "/" & T.Z.ToString
+                Spawn_Vehicle = Spawn_Amphibius.Dequeue()
+                AIpathFinding += Spawn_Vehicle.X.ToString & "/" & Spawn_Vehicle.Z.ToString
                 If p < S Then AIpathFinding += " , "
             Next
             AIpathFinding += Chr(13) & Chr(10) & "ai.setSmoothing 6 20" + vbCrLf
